@@ -53,10 +53,10 @@ Public Class JobTests
             Form.btnInit.PerformClick()
             Pump()
             Form.btnClose.PerformClick()
-            Assert.Matches("Closing DMM...\r\n\S+ Closed\r\n$", Form.txtStatus.Text)
             Setup(Sim:=GoodSim.Replace("3001=5", "3001=128"))
             Pump()
             Assert.Equal("00000101", Lit(Form.UcDIORead1))
+            Assert.Matches("Closing DMM...\r\n\S+ Closed\r\n$", Form.txtStatus.Text)
         End Using
     End Sub
 End Class
