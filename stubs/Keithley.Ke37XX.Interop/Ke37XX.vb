@@ -11,11 +11,11 @@ Public Class Ke37XX
     Private IsOpen As Boolean = False
     Private ReadOnly Errors As New Queue(Of KeyValuePair(Of Integer, String))
 
-    Public ReadOnly Property Utility As New Ke37XXUtility(Me)
-    Public ReadOnly Property Identity As New Ke37XXIdentity(Me)
-    Public ReadOnly Property System As New Ke37XXSystem(Me)
-    Public ReadOnly Property DIO As New Ke37XXDIO(Me)
-    Public ReadOnly Property Channel As New Ke37XXChannel(Me)
+    Public ReadOnly Property Utility As New Ke37XXUtility With {.Rack = Me}
+    Public ReadOnly Property Identity As New Ke37XXIdentity With {.Rack = Me}
+    Public ReadOnly Property System As New Ke37XXSystem With {.Rack = Me}
+    Public ReadOnly Property DIO As New Ke37XXDIO With {.Rack = Me}
+    Public ReadOnly Property Channel As New Ke37XXChannel With {.Rack = Me}
 
     Public Sub Initialize(ResourceName As String, IdQuery As Boolean, Reset As Boolean, OptionString As String)
         Dim Resource As String = Nothing
@@ -82,11 +82,15 @@ Public Class Ke37XX
     End Sub
 End Class
 
+''' <summary>
+''' A group of the driver's members, working on the session that made it.
+''' </summary>
+Public MustInherit Class Ke37XXGroup
+    Friend Rack As Ke37XX
+End Class
+
 Public Class Ke37XXUtility
-    Private ReadOnly Rack As Ke37XX
-    Friend Sub New(Rack As Ke37XX)
-        Me.Rack = Rack
-    End Sub
+    Inherits Ke37XXGroup
 
     Public Sub Reset()
         Rack.ClearErrors()
@@ -98,10 +102,7 @@ Public Class Ke37XXUtility
 End Class
 
 Public Class Ke37XXIdentity
-    Private ReadOnly Rack As Ke37XX
-    Friend Sub New(Rack As Ke37XX)
-        Me.Rack = Rack
-    End Sub
+    Inherits Ke37XXGroup
 
     Public ReadOnly Property InstrumentModel As String
         Get
@@ -111,17 +112,17 @@ Public Class Ke37XXIdentity
 End Class
 
 Public Class Ke37XXSystem
+    Inherits Ke37XXGroup
+
     Public ReadOnly Property Card As Ke37XXCard
-    Friend Sub New(Rack As Ke37XX)
-        Card = New Ke37XXCard(Rack)
-    End Sub
+        Get
+            Return New Ke37XXCard With {.Rack = Rack}
+        End Get
+    End Property
 End Class
 
 Public Class Ke37XXCard
-    Private ReadOnly Rack As Ke37XX
-    Friend Sub New(Rack As Ke37XX)
-        Me.Rack = Rack
-    End Sub
+    Inherits Ke37XXGroup
 
     ''' <summary>
     ''' Model is the "slotN" line of the file, empty for an empty slot; the other details are empty.
@@ -135,10 +136,7 @@ Public Class Ke37XXCard
 End Class
 
 Public Class Ke37XXDIO
-    Private ReadOnly Rack As Ke37XX
-    Friend Sub New(Rack As Ke37XX)
-        Me.Rack = Rack
-    End Sub
+    Inherits Ke37XXGroup
 
     ''' <summary>
     ''' The simulated lines are inputs only, so the mode is taken and not kept.
@@ -149,10 +147,7 @@ Public Class Ke37XXDIO
 End Class
 
 Public Class Ke37XXChannel
-    Private ReadOnly Rack As Ke37XX
-    Friend Sub New(Rack As Ke37XX)
-        Me.Rack = Rack
-    End Sub
+    Inherits Ke37XXGroup
 
     ''' <summary>
     ''' The channel's line of the file; a channel with no line queues an error and reads 0.
