@@ -22,14 +22,24 @@ Public Class InitErrorTests
         Assert.Matches("^Init Exception : .*TCPIP0::LOCALHOST::INSTR -999,ErrorQuery exception: ", DMM.Equip_Error)
     End Sub
 
+    ''' <summary>
+    ''' A DMM that is not a 3706A.
+    ''' </summary>
+    Private Class OtherDMM
+        Inherits DMM_Class
+    End Class
+
     <Fact>
-    Sub No3750InTheSlotFailsDIOInit()
+    Sub No3750InTheSlotOrNo3706AFailsDIOInit()
         Setup(Sim:=GoodSim.Replace("slot3=3750", "slot3=3720"))
         Dim DMM As New DMM_Keithley3706A(1, IniFileName)
         Dim DIO As New DIO_Keithley3750(1, IniFileName, DMM)
         Assert.False(DIO.InittedOK)
         Assert.Equal("3750 Card not found in slot 3", DIO.Equip_Error)
         DMM.CloseDevice()
+        DIO = New DIO_Keithley3750(1, IniFileName, New OtherDMM)
+        Assert.Equal("Incorrect DMM type for 3750", DIO.Equip_Error)
+        Assert.Equal({"Not initialized!"}, DIO.TextChannelList())
     End Sub
 End Class
 
