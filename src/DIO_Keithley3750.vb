@@ -70,7 +70,7 @@ Friend Class DIO_Keithley3750
     Friend Overrides Function TextChannelList() As String()
         ' These listed numbers include the mainframe's BaseChannel. ReadByte subtracts it again.
         If Mainframe Is Nothing Then Return New String() {"Not initialized!"}
-        Return New String() {CStr(Mainframe.BaseChannel + MyAddress + 1) & " - " & CStr(Mainframe.BaseChannel + MyAddress + 5) & " DIO Keithley 3750"}
+        Return New String() {CStr(Mainframe.BaseChannel + MyAddress + 1) & " - " & CStr(Mainframe.BaseChannel + MyAddress + NumDIOPorts) & " DIO Keithley 3750"}
     End Function
 
     Friend Overrides Function ReadByte(ByVal Channel As Integer, ByRef Value As Byte) As Boolean
