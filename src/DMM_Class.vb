@@ -43,7 +43,7 @@ Friend MustInherit Class DMM_Class
         Dim List As String() = New String() {"Not initialized!"}
         If Not InittedOK Then Return List
         If InputChannels = 1 Then
-            List(0) = CStr(MyAddress) & " " & CStr(DMMName)
+            List(0) = CStr(MyAddress) & " " & DMMName
         Else
             List(0) = CStr(MyAddress + 1) & " - " & CStr(MyAddress + InputChannels) & " " & DMMName
         End If

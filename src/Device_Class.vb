@@ -107,7 +107,6 @@ Friend MustInherit Class Device_Class
         Dim sAddress As String = String.Empty
         Dim lookFor As String = "basechannel"
         Dim bOK As Boolean = False
-        Dim ex As Exception
 
         ' HostedCard must run before this call, or the card is read as a standalone instrument.
         If IsHostedCard > 0 Then
@@ -117,7 +116,7 @@ Friend MustInherit Class Device_Class
             If sAddress = String.Empty Then DeviceError(lookFor & " not found") : Return bOK
             Try
                 MyAddress = Integer.Parse(sAddress)
-            Catch ex
+            Catch ex As Exception
                 DeviceError(lookFor & " parse error: " & ex.Message)
                 Return bOK
             End Try
@@ -160,11 +159,9 @@ Friend MustInherit Class Device_Class
     ''' <param name="Code">String to parse</param>
     ''' <returns>True if string is all numeric.</returns>
     Private Function AllNumbers(ByVal Code As String) As Boolean
-        Dim bAllNumbers As Boolean = True
-
         ' An empty string counts as all numbers. A lone "+" or "-" also passes and fails later in
         ' Integer.Parse.
-        Do While bAllNumbers And Code.Length > 0
+        Do While Code.Length > 0
             If "01234567890+-".IndexOf(Code(0)) < 0 Then Return False
             Code = Code.Substring(1)
         Loop
