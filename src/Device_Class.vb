@@ -13,7 +13,7 @@ Friend MustInherit Class Device_Class
     ''' means a card hosted in a slot, and the value is the multiplier that turns the slot into an
     ''' address.
     ''' </summary>
-    Private IsHostedCard As Integer = 0
+    Private HostedCardMultiplier As Integer = 0
     Protected CardSlot As Integer = 0
 
     Friend Class Device_Address_Range
@@ -88,7 +88,7 @@ Friend MustInherit Class Device_Class
             CardSlot = Integer.Parse(sCardSlot)
             ' Slot 2 with multiplier 1000 gives address 2000. Card channels are then numbered 2001
             ' and up.
-            MyAddress = CardSlot * IsHostedCard
+            MyAddress = CardSlot * HostedCardMultiplier
             bOK = True
         Catch ex As Exception
             ' A non-numeric or out-of-range slot lands here, and MyAddress keeps its previous
@@ -109,7 +109,7 @@ Friend MustInherit Class Device_Class
         Dim bOK As Boolean = False
 
         ' HostedCard must run before this call, or the card is read as a standalone instrument.
-        If IsHostedCard > 0 Then
+        If HostedCardMultiplier > 0 Then
             If Not ReadSlotAddress(DeviceSection, INIFileName) Then Return False
         Else
             sAddress = IniFile.ReadINIFile(DeviceSection, lookFor, String.Empty, INIFileName, False, False)
@@ -123,7 +123,7 @@ Friend MustInherit Class Device_Class
         End If
 
         ' Hosted cards skip "device". Their name comes from the card itself later.
-        If IsHostedCard = 0 Then
+        If HostedCardMultiplier = 0 Then
             sDevice = IniFile.ReadINIFile(DeviceSection, "device", String.Empty, INIFileName, False, False)
             If sDevice = String.Empty Then DeviceError("Device Parameter Not Specified") : Return bOK
             ' Upper-cased and trimmed because the DMM passes this string to the driver as its
@@ -142,7 +142,7 @@ Friend MustInherit Class Device_Class
     End Sub
 
     Protected Sub HostedCard(ByVal CardAddressMultiplier As Integer)
-        IsHostedCard = CardAddressMultiplier
+        HostedCardMultiplier = CardAddressMultiplier
     End Sub
 
     ''' <summary>

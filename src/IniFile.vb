@@ -10,15 +10,15 @@ Module IniFile
     Public Function ReadINIFile(ByVal Section As String, ByVal Key As String, ByVal DefaultValue As String, ByVal FileName As String, Optional ByVal Unicode As Boolean = False, Optional ByVal ForceOut As Boolean = False) As String
         Const ssize As Integer = 4096
         ' The API fills this buffer in place, so a value longer than 4095 characters is cut short.
-        Dim s1 As String = New String(Chr(32), ssize)
+        Dim Buffer As String = New String(Chr(32), ssize)
         Dim dResult As UInteger
         If Unicode Then
-            dResult = GetPrivateProfileStringW(Section, Key, String.Empty, s1, ssize, FileName)
+            dResult = GetPrivateProfileStringW(Section, Key, String.Empty, Buffer, ssize, FileName)
         Else
-            dResult = GetPrivateProfileString(Section, Key, String.Empty, s1, ssize, FileName)
+            dResult = GetPrivateProfileString(Section, Key, String.Empty, Buffer, ssize, FileName)
         End If
         If dResult > 0 Then
-            Return s1.Substring(0, CInt(dResult))
+            Return Buffer.Substring(0, CInt(dResult))
         Else
             Return DefaultValue
         End If
