@@ -1,4 +1,4 @@
-Public Class JobTests
+Public Class FrmMainTests
     Private Class Start
         Inherits Global.EvtaLor.My.MyApplication
         Function MainFormMade() As Form
